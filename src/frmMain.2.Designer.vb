@@ -1,0 +1,55 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents grpSelectImage As System.Windows.Forms.GroupBox
+    Friend WithEvents btnBrowse As System.Windows.Forms.Button
+    Friend WithEvents txtImg As System.Windows.Forms.TextBox
+    Friend WithEvents grpSettings As System.Windows.Forms.GroupBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents cntColorCount As System.Windows.Forms.NumericUpDown
+    Friend WithEvents sStatus As System.Windows.Forms.StatusStrip
+    Friend WithEvents cntDespeckleLevel As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents cntCornerSurround As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents cntCornerAlwaysThreshold As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents cntTangentSurround As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents cntLineReversionThreshold As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents cntFilterIterations As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents cntErrorThreshold As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents cntDPI As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents cntDespeckleTightness As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents chkPreserveWidth As System.Windows.Forms.CheckBox
+    Friend WithEvents cntWidthWeightFactor As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents lblStatus As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents threadCreateSVG As System.ComponentModel.BackgroundWorker
+    Friend WithEvents progBar As System.Windows.Forms.ToolStripProgressBar
+    Friend WithEvents chkCenterLine As System.Windows.Forms.CheckBox
+    Friend WithEvents cntCornerThreshold As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents ColorSpy As System.Windows.Forms.Timer
+    Friend WithEvents picSocialClubLogo As System.Windows.Forms.PictureBox
+    Friend WithEvents MenuMain As System.Windows.Forms.MenuStrip
+    Friend WithEvents FileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnSave As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EditToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AboutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnCredentials As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ImgEmblem As System.Windows.Forms.ImageList
+    Friend WithEvents MenuEmblem As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents btnDeleteEmblem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnPresets As System.Windows.Forms.Button
+    Friend WithEvents threadUploadEmblem As System.ComponentModel.BackgroundWorker
+    Friend WithEvents threadRefreshEmblems As System.ComponentModel.BackgroundWorker
+    Friend WithEvents chkAutoPreview As System.Windows.Forms.ToolStripMenuItem
+End Class
