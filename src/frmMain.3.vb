@@ -314,7 +314,7 @@ Partial Public Class frmMain
     Private Sub LoadSVG(ByVal SVGFile As String)
         ' Open throws on a missing or malformed file, and nothing here catches it, so the
         ' exception reaches the caller.
-        Dim dcSVGDoc As Svg.SvgDocument = Svg.SvgDocument.Open(SVGFile, Nothing)
+        Dim dcSVGDoc As Svg.SvgDocument = Svg.SvgDocument.Open(SVGFile)
         ' Draw renders the whole document into a bitmap that replaces the current preview.
         picPreview.Image = dcSVGDoc.Draw()
     End Sub

@@ -517,7 +517,7 @@ Partial Public Class frmMain
             json = JsonConvert.DeserializeObject(Of RockstarSocialClub.RootObject)(strContent)
 
             If Not json.crews Is Nothing Then
-                For Each data In json.crews
+                For Each data As RockstarSocialClub.Crew In json.crews
                     threadRefreshEmblems.ReportProgress(1, data)
                 Next
             End If
@@ -578,7 +578,7 @@ Partial Public Class frmMain
                     ' The bytes kept in the item's Tag are UTF-16, not UTF-8.
                     Dim bSVGdata() As Byte = System.Text.Encoding.Unicode.GetBytes(strSVG)
 
-                    Dim svgDoc As SvgDocument = SvgDocument.Open(New IO.MemoryStream(bSVGdata))
+                    Dim svgDoc As SvgDocument = SvgDocument.Open(Of SvgDocument)(New IO.MemoryStream(bSVGdata))
                     Dim info As New RefreshEmblemInfo
                     ' The SVG is rendered on the worker thread; only the finished image goes to
                     ' the UI.

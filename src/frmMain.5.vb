@@ -18,7 +18,7 @@ Partial Public Class frmMain
                     ' The item's Tag holds the raw SVG bytes, which are rendered straight into the
                     ' preview box.
                     Dim bytSVG As Byte() = CType(lstEmblems.Items.Item(li.Index).Tag, Byte())
-                    Dim svgPreview As Svg.SvgDocument = Svg.SvgDocument.Open(New MemoryStream(bytSVG))
+                    Dim svgPreview As Svg.SvgDocument = Svg.SvgDocument.Open(Of Svg.SvgDocument)(New MemoryStream(bytSVG))
                     picPreview.Image = svgPreview.Draw
 
                     ' The item is deselected after previewing, so the publish, activate and delete

@@ -8,7 +8,7 @@ Partial Public Class frmMain
     Private Sub LoadPresets()
         If Not FileIO.FileSystem.FileExists(strIni) Then Return
         Dim PresetList As String = ReadIniSection("Presets")
-        For Each str In Split(PresetList, vbCrLf)
+        For Each str As String In Split(PresetList, vbCrLf)
             ' Lines without "=" are skipped; this covers the blank lines and trailing text around
             ' the section body.
             If str.Contains("=") Then

@@ -107,6 +107,13 @@ Partial Public Class frmMain
     Public Shared Function SendMessage(hWnd As IntPtr, msg As Integer, wParam As IntPtr, lParam As IntPtr) As Integer
     End Function
 
+    ''' <summary>
+    ''' Accepts the web service's certificate; Form1_Load installs this as the process-wide callback.
+    ''' </summary>
+    Private Function ValidateCallback(sender As Object, certificate As System.Security.Cryptography.X509Certificates.X509Certificate, chain As System.Security.Cryptography.X509Certificates.X509Chain, sslPolicyErrors As Net.Security.SslPolicyErrors) As Boolean
+        Return True
+    End Function
+
     Private Declare Function GetDC Lib "user32" (ByVal hwnd As Integer) As Integer
     ''' <summary>
     ''' GetPixel returns a COLORREF laid out as 0x00BBGGRR, with red in the low byte.
