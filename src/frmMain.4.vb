@@ -123,7 +123,7 @@ Partial Public Class frmMain
         ' When the text box holds a URL, the image is read from the local path
         ' autotraceDIR\tmp_download plus the URL's extension.
         If Uri.IsWellFormedUriString(txtImg.Text, UriKind.Absolute) Then
-            ImgFile = autotraceDIR & "\tmp_download" & IO.Path.GetExtension(ImgFile)
+            ImgFile = IO.Path.Combine(autotraceDIR, "tmp_download" & IO.Path.GetExtension(ImgFile))
         End If
         s.ImgFile = ImgFile
 
@@ -169,7 +169,7 @@ Partial Public Class frmMain
             End Using
 
             ' The tracer always reads a BMP at this fixed path, and each run overwrites it.
-            ImgFile = autotraceDIR & "\tmp.bmp"
+            ImgFile = IO.Path.Combine(autotraceDIR, "tmp.bmp")
             newImg.Save(ImgFile, ImageFormat.Bmp)
 
             Dim centerline As String = String.Empty

@@ -435,9 +435,10 @@ Partial Public Class frmMain
     Private Sub txtHTMLColor_KeyUp(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) _
         Handles txtHTMLColor.KeyUp
         Try
-            ' Partial input such as "3F" while typing makes FromHtml throw. The exception is
-            ' swallowed, so the previous color stays until the text parses.
-            Me.picBackgroundColor.BackColor = ColorTranslator.FromHtml("#" & Me.txtHTMLColor.Text)
+            ' Partial input such as "3F" while typing would parse as a number, not as RRGGBB, so
+            ' the previous color stays until all six digits are typed. Text that does not parse
+            ' throws, and the exception is swallowed.
+            If Me.txtHTMLColor.Text.Length = 6 Then Me.picBackgroundColor.BackColor = ColorTranslator.FromHtml("#" & Me.txtHTMLColor.Text)
         Catch ex As Exception
         End Try
         ' While typing, the preview is rebuilt only on Enter, so it does not render on every

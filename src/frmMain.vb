@@ -54,7 +54,7 @@ Partial Public Class frmMain
     ''' These paths follow the executable's folder, not the current working directory.
     ''' </summary>
     Public ReadOnly strIni As String = Application.StartupPath & "\config.ini"
-    Private ReadOnly autotraceDIR As String = Application.StartupPath & "\autotrace"
+    Private ReadOnly autotraceDIR As String = IO.Path.Combine(Application.StartupPath, "autotrace")
     ''' <summary>
     ''' Field initializers run in declaration order. autotraceDIR must stay above this line;
     ''' otherwise it is still Nothing here and the path becomes "\autotrace.exe".

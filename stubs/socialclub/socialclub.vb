@@ -86,6 +86,7 @@ Module socialclub
                     SyncLock StateLock
                         res = Handle(req)
                     End SyncLock
+                    Console.WriteLine(req.Method & " " & req.Path & " " & res.Status)
                     Dim body As Byte() = Encoding.UTF8.GetBytes(res.Body)
                     Dim head As New StringBuilder("HTTP/1.1 " & res.Status & vbCrLf)
                     head.Append("Content-Type: " & res.ContentType & vbCrLf & "Content-Length: " & body.Length & vbCrLf)
@@ -100,6 +101,7 @@ Module socialclub
             End Using
         Catch ex As Exception
             ' A dropped connection or failed handshake ends only this connection.
+            If TypeOf ex IsNot IOException Then Console.Error.WriteLine(ex.ToString())
         End Try
     End Sub
 
@@ -248,7 +250,7 @@ Module socialclub
                 Dim body As JObject = JObject.Parse(req.Body)
                 Dim target As JObject = crews.FirstOrDefault(Function(c) CStr(c("CrewName")) = CStr(body("crewName")) AndAlso CBool(c("CanEditCrewSettings")))
                 If target Is Nothing Then Return New Response With {.ContentType = "application/json", .Body = "{""Status"":false}"}
-                Data("crews").First(Function(c) CInt(c("CrewId")) = CInt(target("CrewId")))("CrewColour") = CStr(body("crewColor"))
+                Data("crews").Cast(Of JObject)().First(Function(c) CInt(c("CrewId")) = CInt(target("CrewId")))("CrewColour") = CStr(body("crewColor"))
                 Return New Response With {.ContentType = "application/json", .Body = "{""Status"":true}"}
         End Select
         If req.Method = "GET" AndAlso req.Path.EndsWith("/manage/edit") Then
