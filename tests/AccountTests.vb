@@ -7,19 +7,11 @@ Public Class AccountTests
     <Fact>
     Public Sub SignInRefusesAWrongPasswordThenSignsInStoresCredentialsAndSignsOut()
         Post(Sub() Main.btnCredentials.PerformClick())
-        Dim login As SCEC.frmLogin = CType(FindForm("frmLogin"), SCEC.frmLogin)
-        Post(Sub()
-                 login.txtUsername.Text = "tester"
-                 login.txtPassword.Text = "wrong"
-                 login.btnSignIn.PerformClick()
-             End Sub)
+        Dim login As SCEC.frmLogin = SignInThroughDialog("wrong")
         Assert.StartsWith("Sign in failed", Answer())
         Assert.True(Run(Function() login.Visible AndAlso Not Main.isLoggedIn() AndAlso Main.lblLoggedInUser.Text = ""))
 
-        Post(Sub()
-                 login.txtPassword.Text = "secret"
-                 login.btnSignIn.PerformClick()
-             End Sub)
+        SignInThroughDialog("secret")
         WaitFor(Function() Not login.Visible)
         WaitIdle()
         Assert.Equal("tester", Run(Function() Main.lblLoggedInUser.Text))

@@ -79,12 +79,7 @@ Public Class EmblemTests
         ChooseImage(svg)
         Post(Sub() Main.btnCreate.PerformClick())
         Assert.StartsWith("Error: Not authorized.", Answer("Yes"))
-        Dim login As SCEC.frmLogin = CType(FindForm("frmLogin"), SCEC.frmLogin)
-        Post(Sub()
-                 login.txtUsername.Text = "tester"
-                 login.txtPassword.Text = "secret"
-                 login.btnSignIn.PerformClick()
-             End Sub)
+        Dim login As SCEC.frmLogin = SignInThroughDialog("secret")
         WaitFor(Function() Not login.Visible)
         WaitIdle()
         Assert.True(Run(Function() Main.isLoggedIn()))

@@ -153,6 +153,19 @@ Public Module TestData
     End Sub
 
     ''' <summary>
+    ''' Fills the open sign-in dialog with the account and the given password and presses Sign in.
+    ''' </summary>
+    Public Function SignInThroughDialog(password As String) As SCEC.frmLogin
+        Dim login As SCEC.frmLogin = CType(FindForm("frmLogin"), SCEC.frmLogin)
+        Post(Sub()
+                 login.txtUsername.Text = "tester"
+                 login.txtPassword.Text = password
+                 login.btnSignIn.PerformClick()
+             End Sub)
+        Return login
+    End Function
+
+    ''' <summary>
     ''' Puts a path or URL in the image box, as typing it does.
     ''' </summary>
     Public Sub ChooseImage(file As String)
