@@ -14,7 +14,7 @@ Public Module UiHost
     Public ReadOnly IniFile As String = Path.Combine(Folder, "config.ini")
 
     ''' <summary>
-    ''' Starts the program with the given config.ini, once per test run.
+    ''' Writes a known config.ini and starts the program, once per test run.
     ''' </summary>
     Public Sub Start()
         SyncLock Shown
