@@ -26,6 +26,7 @@ Partial Public Class frmMain
         Dim assemblyName As New System.Reflection.AssemblyName(args.Name)
         Dim path As String = "SCEC." & assemblyName.Name & ".dll"
         Using stm As IO.Stream = executingAssembly.GetManifestResourceStream(path)
+            If stm Is Nothing Then Return Nothing
             Dim assemblyRawBytes(stm.Length - 1) As Byte
             stm.Read(assemblyRawBytes, 0, assemblyRawBytes.Length)
             stm.Close()
@@ -65,7 +66,7 @@ Partial Public Class frmMain
     Function SetColor(CrewUrl As String, Optional strColor As String = "#FFFFFF") As Boolean
         Try
 
-            Dim SendRequest As HttpWebRequest = HttpWebRequest.Create("http://socialclub.rockstargames.com" & CrewUrl & "/manage/edit")
+            Dim SendRequest As HttpWebRequest = HttpWebRequest.Create("https://socialclub.rockstargames.com" & CrewUrl & "/manage/edit")
             SendRequest.Headers = headers
             System.Net.ServicePointManager.Expect100Continue = False
 
@@ -104,7 +105,7 @@ Partial Public Class frmMain
                 For Each EditCrew As RockstarSocialClub.EditCrew In MyCrews
                     If Not EditCrew.CrewName Is Nothing Then
                         If EditCrew.CanEditCrewSettings = True And EditCrew.CrewUrl = CrewUrl Then
-                            SendRequest = HttpWebRequest.Create("http://socialclub.rockstargames.com/crewsapi/EditCrew")
+                            SendRequest = HttpWebRequest.Create("https://socialclub.rockstargames.com/crewsapi/EditCrew")
                             SendRequest.Headers = headers
                             System.Net.ServicePointManager.Expect100Continue = False
 
@@ -119,11 +120,12 @@ Partial Public Class frmMain
                             SendRequest.Referer = ("http://socialclub.rockstargames.com" & CrewUrl & "/manage/edit")
                             SendRequest.CookieContainer = AccountCookie
 
-                            Dim body As String = "{""loadData"":false,""__RequestVerificationToken"":""" & VerificationToken & """,""crewName"":""" & EditCrew.CrewName & """,""crewMotto"":""" & EditCrew.CrewMotto & """,""crewType"":""" & EditCrew.CrewType & """,""recruitmentStatus"":""" & isClosed & """,""crewColor"":""" & strColor & """,""rankTitle1"":""" & EditCrew.rankTitle1 & """,""rankTitle2"":""" & EditCrew.rankTitle2 & """,""rankTitle3"":""" & EditCrew.rankTitle3 & """,""rankTitle4"":""" & EditCrew.rankTitle4 & """,""rankTitle5"":""" & EditCrew.rankTitle5 & """,""rankTitle6"":""" & EditCrew.rankTitle6 & """,""rankTitle7"":""" & EditCrew.rankTitle7 & """,""rankTitle8"":""" & EditCrew.rankTitle8 & """,""rankTitle9"":""" & EditCrew.rankTitle9 & """,""rankTitle10"":""" & EditCrew.rankTitle10 & """,""crewAnimation"":""" & EditCrew.crewAnimation & """,""Status"":true}"
+                            Dim body As String = "{""loadData"":false,""__RequestVerificationToken"":""" & Web.HttpUtility.JavaScriptStringEncode(VerificationToken) & """,""crewName"":""" & Web.HttpUtility.JavaScriptStringEncode(EditCrew.CrewName) & """,""crewMotto"":""" & Web.HttpUtility.JavaScriptStringEncode(EditCrew.CrewMotto) & """,""crewType"":""" & Web.HttpUtility.JavaScriptStringEncode(EditCrew.CrewType) & """,""recruitmentStatus"":""" & isClosed & """,""crewColor"":""" & Web.HttpUtility.JavaScriptStringEncode(strColor) & """,""rankTitle1"":""" & Web.HttpUtility.JavaScriptStringEncode(EditCrew.rankTitle1) & """,""rankTitle2"":""" & Web.HttpUtility.JavaScriptStringEncode(EditCrew.rankTitle2) & """,""rankTitle3"":""" & Web.HttpUtility.JavaScriptStringEncode(EditCrew.rankTitle3) & """,""rankTitle4"":""" & Web.HttpUtility.JavaScriptStringEncode(EditCrew.rankTitle4) & """,""rankTitle5"":""" & Web.HttpUtility.JavaScriptStringEncode(EditCrew.rankTitle5) & """,""rankTitle6"":""" & Web.HttpUtility.JavaScriptStringEncode(EditCrew.rankTitle6) & """,""rankTitle7"":""" & Web.HttpUtility.JavaScriptStringEncode(EditCrew.rankTitle7) & """,""rankTitle8"":""" & Web.HttpUtility.JavaScriptStringEncode(EditCrew.rankTitle8) & """,""rankTitle9"":""" & Web.HttpUtility.JavaScriptStringEncode(EditCrew.rankTitle9) & """,""rankTitle10"":""" & Web.HttpUtility.JavaScriptStringEncode(EditCrew.rankTitle10) & """,""crewAnimation"":""" & Web.HttpUtility.JavaScriptStringEncode(EditCrew.crewAnimation) & """,""Status"":true}"
                             SendRequest.ContentLength = System.Text.Encoding.UTF8.GetByteCount(body)
                             Dim dataStream As Stream = SendRequest.GetRequestStream()
                             Dim postBytes As Byte() = System.Text.Encoding.UTF8.GetBytes(body)
                             dataStream.Write(postBytes, 0, postBytes.Length)
+                            dataStream.Close()
                             SendRequest.Timeout = intTimeout
                             Dim RequeDo = CType(SendRequest.GetResponse, HttpWebResponse)
                             ResponstStream = RequeDo.GetResponseStream()

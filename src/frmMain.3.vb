@@ -48,6 +48,7 @@ Partial Public Class frmMain
             ' While threadCreateSVG is busy, the check still reports True but skips writing the
             ' file, so an earlier tmp_download stays as it was.
             If threadCreateSVG.IsBusy Then
+                response.Close()
                 Return True
             End If
             Dim bufferSize As Integer = 1024
@@ -55,15 +56,15 @@ Partial Public Class frmMain
             Dim bytesRead As Integer = 0
             ' The target name is fixed, for example autotraceDIR & "\tmp_download.png".
             ' File.Create overwrites whatever the previous download left there.
-            Dim fileStream As FileStream = File.Create(autotraceDIR & "\tmp_download" & Path.GetExtension(url))
-            ' Read may return fewer than 1024 bytes. Only a return of 0 marks the end of the
-            ' stream, so the loop writes exactly bytesRead each pass.
-            bytesRead = responseStream.Read(buffer, 0, bufferSize)
-            While bytesRead <> 0
-                fileStream.Write(buffer, 0, bytesRead)
+            Using fileStream As FileStream = File.Create(autotraceDIR & "\tmp_download" & Path.GetExtension(url))
+                ' Read may return fewer than 1024 bytes. Only a return of 0 marks the end of the
+                ' stream, so the loop writes exactly bytesRead each pass.
                 bytesRead = responseStream.Read(buffer, 0, bufferSize)
-            End While
-            fileStream.Close()
+                While bytesRead <> 0
+                    fileStream.Write(buffer, 0, bytesRead)
+                    bytesRead = responseStream.Read(buffer, 0, bufferSize)
+                End While
+            End Using
             response.Close()
             responseStream.Close()
         Catch ex As Exception
@@ -379,6 +380,7 @@ Partial Public Class frmMain
         request.Accept = "text/html, application/xhtml+xml, */*"
         request.CookieContainer = AccountCookie
         Dim response As HttpWebResponse = DirectCast(request.GetResponse(), HttpWebResponse)
+        response.Close()
         ' Dropping the container is what makes isLoggedIn return False from here on.
         AccountCookie = Nothing
         btnRefreshEmblems.Enabled = False

@@ -39,6 +39,7 @@ Partial Public Class frmMain
             End If
             Dim readerT As New StreamReader(dataStreamT)
             Dim hrsLoginData As String = readerT.ReadToEnd()
+            responseT.Close()
 
             ' The token has to come from the same session whose cookies are in hrsCookie. If the
             ' field is not found, getNameValue returns "" and the POST goes out with an empty
@@ -99,7 +100,7 @@ Partial Public Class frmMain
     ''' re-wrapped. Anything else is traced into tmpFile first and then uploaded.
     ''' </summary>
     Private Sub btnCreate_Click(sender As Object, e As EventArgs) Handles btnCreate.Click
-        If IO.Path.GetExtension(txtImg.Text) = ".svg" Then
+        If IO.Path.GetExtension(txtImg.Text).ToLower() = ".svg" Then
             ' Is already an SVG so upload directly
             DisableControls()
             UploadEmblem(txtImg.Text, True)
@@ -167,10 +168,12 @@ Partial Public Class frmMain
                 graphic.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
                 graphic.DrawImage(tmpImg, 0, 0, newWidth, newHeight)
             End Using
+            tmpImg.Dispose()
 
             ' The tracer always reads a BMP at this fixed path, and each run overwrites it.
             ImgFile = IO.Path.Combine(autotraceDIR, "tmp.bmp")
             newImg.Save(ImgFile, ImageFormat.Bmp)
+            newImg.Dispose()
 
             Dim centerline As String = String.Empty
             If chkCenterLine.Checked Then centerline = " -centerline"
@@ -226,7 +229,7 @@ Partial Public Class frmMain
             End While
 
             ' e.Result stays Nothing when the tracer wrote no file, so the completed handler skips
-            ' LoadSVG.
+            ' LoadSVG and restores the controls.
             If My.Computer.FileSystem.FileExists(SVGFile) Then
                 If Upload Then
                     Dim originalSVG As Boolean = False
@@ -267,13 +270,15 @@ Partial Public Class frmMain
             ' Only the preview path calls ProcessDone here. The upload path restores the controls
             ' in threadUploadEmblem_RunWorkerCompleted.
             If s.Preview Then ProcessDone()
+        Else
+            ProcessDone()
         End If
     End Sub
     Private Sub PreviewSVG()
         Try
             If txtImg.Text.Length = 0 Then Exit Sub
 
-            If IO.Path.GetExtension(txtImg.Text) = ".svg" Then
+            If IO.Path.GetExtension(txtImg.Text).ToLower() = ".svg" Then
                 LoadSVG(txtImg.Text)
             Else
                 If Not threadCreateSVG.IsBusy Then
@@ -388,13 +393,13 @@ Partial Public Class frmMain
             reader.Close()
 
             ' The status is found by text, not by a JSON parser. It is the text after the first
-            ' Status": up to the next comma, converted to Integer. Text that does not convert
-            ' throws and is reported by the catch.
+            ' Status": up to the next comma or closing brace, converted to Integer. Text that does
+            ' not convert throws and is reported by the catch.
             If responseFromServer.Contains("Status"":") Then
                 ' Expecting something like:
                 ' {"crewId":373672,"emblemId":5048372,"Status":200}
                 Dim strStatus As String = Split(responseFromServer, "Status"":", 2)(1)
-                Dim Status As Integer = strStatus.Split(",")(0)
+                Dim Status As Integer = strStatus.Split(","c, "}"c)(0)
                 Select Case Status
                     Case 0 ' Unauthorized
                         Dim dr = MsgBox("Error: Not authorized." & vbNewLine & "Would you like to change your login credentials?", MsgBoxStyle.Critical + MsgBoxStyle.YesNo)

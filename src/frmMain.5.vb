@@ -183,12 +183,11 @@ Partial Public Class frmMain
                     response.Close()
                     sr.Close()
                     If results.Contains("Status" & Chr(34) & ":") Then
-                        ' Takes the text after the first "Status": and reads up to the next comma.
-                        ' For example, {"Status":200,"Msg":""} gives 200. If Status is the last
-                        ' field, the piece is "200}" and CInt throws, which lands in the Catch
-                        ' below.
+                        ' Takes the text after the first "Status": and reads up to the next comma
+                        ' or closing brace. For example, {"Status":200,"Msg":""} and
+                        ' {"Msg":"","Status":200} both give 200.
                         Dim instance As String = Split(results, "Status" & Chr(34) & ":", 2)(1)
-                        Dim spl() As String = instance.Split(CType(",", Char()))
+                        Dim spl() As String = instance.Split(","c, "}"c)
                         Dim statusVal As Integer = CInt(spl(0))
                         Select Case statusVal
                             Case 0
@@ -217,59 +216,63 @@ Partial Public Class frmMain
         End Try
     End Sub
     Private Sub btnDeleteEmblem_Click(sender As System.Object, e As System.EventArgs) Handles btnDeleteEmblem.Click
-        For Each li As ListViewItem In lstEmblems.Items
-            If li.Selected Then
-                li.Selected = False
+        Try
+            For Each li As ListViewItem In lstEmblems.Items
+                If li.Selected Then
+                    li.Selected = False
 
-                Dim rfi As RockstarRequestInfo = getRockstarRequestInfo()
-                Dim hash As String = rfi.hash
-                Dim rvt As String = rfi.RequestVerificationToken
-                Dim original_emblemid As String = li.Name
-                Dim request As HttpWebRequest = WebRequest.Create("https://socialclub.rockstargames.com/emblems/delete")
+                    Dim rfi As RockstarRequestInfo = getRockstarRequestInfo()
+                    Dim hash As String = rfi.hash
+                    Dim rvt As String = rfi.RequestVerificationToken
+                    Dim original_emblemid As String = li.Name
+                    Dim request As HttpWebRequest = WebRequest.Create("https://socialclub.rockstargames.com/emblems/delete")
 
-                ' Set request properties
-                request.Headers = headers
-                request.Headers.Add("X-Requested-With", "XMLHttpRequest")
-                Net.ServicePointManager.Expect100Continue = False
-                request.CookieContainer = AccountCookie
-                request.KeepAlive = True
-                request.ReadWriteTimeout = intTimeout
-                request.Timeout = intTimeout
-                request.Method = "POST"
-                request.UserAgent = strUserAgent
-                request.Accept = "*/*"
-                request.ContentType = "application/x-www-form-urlencoded; charset=UTF-8"
-                request.Referer = "https://socialclub.rockstargames.com/emblems/new"
+                    ' Set request properties
+                    request.Headers = headers
+                    request.Headers.Add("X-Requested-With", "XMLHttpRequest")
+                    Net.ServicePointManager.Expect100Continue = False
+                    request.CookieContainer = AccountCookie
+                    request.KeepAlive = True
+                    request.ReadWriteTimeout = intTimeout
+                    request.Timeout = intTimeout
+                    request.Method = "POST"
+                    request.UserAgent = strUserAgent
+                    request.Accept = "*/*"
+                    request.ContentType = "application/x-www-form-urlencoded; charset=UTF-8"
+                    request.Referer = "https://socialclub.rockstargames.com/emblems/new"
 
-                Dim postData As String = "emblemId=" & original_emblemid & "&targetId=0&emblemType=user&__RequestVerificationToken=" & System.Web.HttpUtility.UrlEncode(rvt)
+                    Dim postData As String = "emblemId=" & original_emblemid & "&targetId=0&emblemType=user&__RequestVerificationToken=" & System.Web.HttpUtility.UrlEncode(rvt)
 
-                ' Write UTF-8 bytes to http request
-                request.ContentLength = postData.Length
-                Dim os As Stream = request.GetRequestStream
-                Dim byteArray() As Byte = System.Text.Encoding.UTF8.GetBytes(postData)
-                os.Write(byteArray, 0, byteArray.Length)
+                    ' Write UTF-8 bytes to http request
+                    request.ContentLength = postData.Length
+                    Dim os As Stream = request.GetRequestStream
+                    Dim byteArray() As Byte = System.Text.Encoding.UTF8.GetBytes(postData)
+                    os.Write(byteArray, 0, byteArray.Length)
 
-                ' Fetch response
-                request.Timeout = intTimeout
-                Dim response As HttpWebResponse = request.GetResponse
-                Dim responseStream As Stream = response.GetResponseStream
-                ' decompress response if it's encoded
-                If response.ContentEncoding.ToLower().Contains("gzip") Then
-                    responseStream = New GZipStream(responseStream, CompressionMode.Decompress)
-                ElseIf response.ContentEncoding.ToLower().Contains("deflate") Then
-                    responseStream = New DeflateStream(responseStream, CompressionMode.Decompress)
+                    ' Fetch response
+                    request.Timeout = intTimeout
+                    Dim response As HttpWebResponse = request.GetResponse
+                    Dim responseStream As Stream = response.GetResponseStream
+                    ' decompress response if it's encoded
+                    If response.ContentEncoding.ToLower().Contains("gzip") Then
+                        responseStream = New GZipStream(responseStream, CompressionMode.Decompress)
+                    ElseIf response.ContentEncoding.ToLower().Contains("deflate") Then
+                        responseStream = New DeflateStream(responseStream, CompressionMode.Decompress)
+                    End If
+                    Dim sr As StreamReader = New StreamReader(responseStream)
+                    Dim results As String = sr.ReadToEnd
+                    os.Close()
+                    response.Close()
+                    sr.Close()
+                    ' The response body is never checked. The list is refreshed whether or not the
+                    ' delete succeeded.
+                    RefreshEmblems()
+                    Exit For
                 End If
-                Dim sr As StreamReader = New StreamReader(responseStream)
-                Dim results As String = sr.ReadToEnd
-                os.Close()
-                response.Close()
-                sr.Close()
-                ' The response body is never checked. The list is refreshed whether or not the
-                ' delete succeeded.
-                RefreshEmblems()
-                Exit For
-            End If
-        Next
+            Next
+        Catch ex As Exception
+            MsgBox("Unable to delete emblem.", MsgBoxStyle.Critical)
+        End Try
     End Sub
 
     Private Sub cntColorCount_ValueChanged(sender As System.Object, e As System.EventArgs) _
@@ -390,6 +393,7 @@ Partial Public Class frmMain
         ' GetPixel returns a COLORREF laid out as 0x00BBGGRR, so red is the low byte and blue the
         ' third. For example, &H00336699 gives R=153, G=102 and B=51, which is shown as "996633".
         Color_Renamed = GetPixel(DC, Cursor.Position.X, Cursor.Position.Y)
+        ReleaseDC(0, DC)
         R_Renamed = CStr(Color_Renamed And &HFF)
         G = CStr((Color_Renamed \ &H100) And &HFF)
         B = CStr((Color_Renamed \ &H10000) And &HFF)

@@ -115,6 +115,7 @@ Partial Public Class frmMain
     End Function
 
     Private Declare Function GetDC Lib "user32" (ByVal hwnd As Integer) As Integer
+    Private Declare Function ReleaseDC Lib "user32" (ByVal hwnd As Integer, ByVal hdc As Integer) As Integer
     ''' <summary>
     ''' GetPixel returns a COLORREF laid out as 0x00BBGGRR, with red in the low byte.
     ''' ColorTranslator.FromWin32 reads that order, but Color.FromArgb would swap red and blue.

@@ -82,11 +82,11 @@ Module sub_global
 
                     Dim serializer As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
                     ' FileMode.Create overwrites any cutFiles.temp left from an earlier call.
-                    Dim file_stream As New FileStream(Global_Parameters.sys_TempPath + "cutFiles.temp", FileMode.Create, FileAccess.Write, FileShare.None)
-                    Dim serializeData As New SavedGridSelection
-                    serializeData = gridSelection
-                    serializer.Serialize(file_stream, serializeData)
-                    file_stream.Close()
+                    Using file_stream As New FileStream(Global_Parameters.sys_TempPath + "cutFiles.temp", FileMode.Create, FileAccess.Write, FileShare.None)
+                        Dim serializeData As New SavedGridSelection
+                        serializeData = gridSelection
+                        serializer.Serialize(file_stream, serializeData)
+                    End Using
 
 
                     ' Called only after the stream is closed, so the file is fully written by

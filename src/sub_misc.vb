@@ -10,8 +10,8 @@ Module sub_misc
         Dim intSample As Integer = 0
 
 
-        ' Each level is held for si_smoother bars, and the length estimate below divides by the
-        ' same value.
+        ' Each level is held for si_smoother bars, and the length below multiplies by the same
+        ' value.
         Dim si_smoother = 2
 
         Dim bnodes = levels
@@ -26,13 +26,13 @@ Module sub_misc
         ' This stays a Double. At bpm 120 it is 16000 / 0.5 = 32000 samples per bar.
         Dim samplesperbar = sample_rate / barspersecond
 
-        ' / is floating division. With 5 levels at bpm 120 this is (1 + 4 / 2) * 32000 = 96000,
-        ' and with 4 levels it is (1 + 1.5) * 32000 = 80000. The result is rounded to Integer on
-        ' assignment. An empty list gives half a bar.
-        Dim numSamples As Integer = ((1 + (bnodes.Count - 1) / si_smoother)) * samplesperbar
+        ' The loop below writes whole samples until a level's count reaches samplesperbar *
+        ' si_smoother, so each level takes that product rounded up. With 5 levels at bpm 120 this
+        ' is 5 * 64000 = 320000. An empty list gives no samples.
+        Dim numSamples As Integer = bnodes.Count * Math.Ceiling(samplesperbar * si_smoother)
         ' Set the object lenghts
 
-        Dim DATA_Length As Integer = numSamples * 2
+        Dim DATA_Length As Integer = numSamples
         ' Calculate total file size (to be specified in Wav header)
         Dim FileSize As Integer = DATA_Length + 46
         ' Create a new empty byte stream   
@@ -76,15 +76,15 @@ Module sub_misc
         dataBytes(26) = (sample_rate \ 65536) Mod 256
         dataBytes(27) = (sample_rate \ 16777216) Mod 256
         ' Data rate (Sample rate * Chan. number * Bits per sample / 8):
-        dataBytes(28) = (sample_rate * 2) Mod 256
-        dataBytes(29) = ((sample_rate * 2) \ 256) Mod 256
-        dataBytes(30) = ((sample_rate * 2) \ 65536) Mod 256
-        dataBytes(31) = ((sample_rate * 2) \ 16777216) Mod 256
+        dataBytes(28) = sample_rate Mod 256
+        dataBytes(29) = (sample_rate \ 256) Mod 256
+        dataBytes(30) = (sample_rate \ 65536) Mod 256
+        dataBytes(31) = (sample_rate \ 16777216) Mod 256
         ' Sound frame size (Chan. number * Bits per sample / 8):
-        dataBytes(32) = 2
+        dataBytes(32) = 1
         dataBytes(33) = 0
-        ' Bits per sample (0x10 = 16):
-        dataBytes(34) = 16
+        ' Bits per sample (0x08 = 8, unsigned):
+        dataBytes(34) = 8
         dataBytes(35) = 0
         ' "data" header:
         dataBytes(36) = 100

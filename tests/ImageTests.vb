@@ -58,6 +58,17 @@ Public Class ImageTests
         WaitIdle()
         Run(Sub() Main.chkBackgroundColor.Checked = False)
         Assert.DoesNotContain(TracedFills(), Function(c) c.R > 240 AndAlso c.G > 240 AndAlso c.B > 240)
+
+        ' A picture too thin to scale makes the worker fail; the controls must come back.
+        Dim thin As String = Path.Combine(Folder, "thin.png")
+        Using bmp As New Bitmap(1, 1100)
+            bmp.Save(thin, Imaging.ImageFormat.Png)
+        End Using
+        ChooseImage(thin)
+        Post(Sub() Main.btnPreview.PerformClick())
+        Assert.StartsWith("[CreateSVG]", Answer())
+        WaitIdle()
+        Assert.True(Run(Function() Main.btnPreview.Enabled AndAlso Main.grpSettings.Enabled AndAlso Main.progBar.Style = ProgressBarStyle.Blocks))
         Assert.Contains(TracedFills(), Function(c) c.R > 200 AndAlso c.G < 50 AndAlso c.B < 50)
     End Sub
 

@@ -41,6 +41,10 @@ Public Class OptionTests
         Threading.Thread.Sleep(500)
         Run(Sub() CallPrivate("btnGrabColor_MouseDown", Main.btnGrabColor, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
         WaitFor(Function() Main.txtHTMLColor.Text = "0CC822")
+        For tick As Integer = 1 To 300
+            Run(Sub() CallPrivate("ColorSpy_Tick", Main.ColorSpy, EventArgs.Empty))
+        Next
+        Assert.Equal("0CC822", Run(Function() Main.txtHTMLColor.Text))
         Run(Sub()
                 CallPrivate("btnGrabColor_MouseUp", Main.btnGrabColor, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
                 spot.Close()

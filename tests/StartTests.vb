@@ -7,5 +7,6 @@ Public Class StartTests
         Assert.True(New FileInfo(Path.Combine(dir, "autotrace.exe")).Length > 0)
         Assert.False(Run(Function() Main.chkAutoPreview.Checked))
         Assert.Equal("tester", Run(Function() Main.lblLoggedInUser.Text))
+        Assert.Throws(Of FileNotFoundException)(Function() Reflection.Assembly.Load("SCEC.NotEmbedded"))
     End Sub
 End Class

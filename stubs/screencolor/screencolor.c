@@ -1,28 +1,49 @@
-/* STAND-IN for the Windows screen-colour calls user32 GetDC and gdi32 GetPixel, which Mono has no
- * library for. The program's SCEC.exe.config maps just these two entries here (dllmap). GetDC
- * gives a handle to the X screen; GetPixel returns the screen pixel at x, y as a COLORREF
- * 0x00BBGGRR, or CLR_INVALID (0xFFFFFFFF) when it can't be read. */
+/* STAND-IN for the Windows screen-colour calls user32 GetDC and ReleaseDC and gdi32 GetPixel, which
+ * Mono has no library for. The program's SCEC.exe.config maps just these entries here (dllmap).
+ * GetDC opens a connection to the X screen and returns its handle (0 when none can be opened);
+ * ReleaseDC closes it. GetPixel returns the screen pixel at x, y as a COLORREF 0x00BBGGRR, or
+ * CLR_INVALID (0xFFFFFFFF) when it can't be read. */
 #include <X11/Xlib.h>
 #include <X11/Xutil.h>
 
-static Display *display;
+#define MAX_DC 1024
+
+static Display *displays[MAX_DC];
 
 int GetDC(int hwnd)
 {
+    int i;
+
     (void)hwnd;
-    if (!display)
-        display = XOpenDisplay(NULL);
-    return display ? 1 : 0;
+    for (i = 0; i < MAX_DC; i++) {
+        if (!displays[i]) {
+            displays[i] = XOpenDisplay(NULL);
+            return displays[i] ? i + 1 : 0;
+        }
+    }
+    return 0;
+}
+
+int ReleaseDC(int hwnd, int hdc)
+{
+    (void)hwnd;
+    if (hdc < 1 || hdc > MAX_DC || !displays[hdc - 1])
+        return 0;
+    XCloseDisplay(displays[hdc - 1]);
+    displays[hdc - 1] = NULL;
+    return 1;
 }
 
 int GetPixel(int hdc, int x, int y)
 {
+    Display *display;
     XImage *image;
     XColor color;
     int screen;
 
-    if (!display || !hdc)
+    if (hdc < 1 || hdc > MAX_DC || !displays[hdc - 1])
         return -1;
+    display = displays[hdc - 1];
     screen = DefaultScreen(display);
     if (x < 0 || y < 0 || x >= DisplayWidth(display, screen) || y >= DisplayHeight(display, screen))
         return -1;

@@ -175,7 +175,7 @@ Module socialclub
     End Function
 
     Private Function Json(status As Integer, Optional extra As String = """Message"":""""") As Response
-        Return New Response With {.ContentType = "application/json; charset=utf-8", .Body = "{""Status"":" & status & "," & extra & "}"}
+        Return New Response With {.ContentType = "application/json; charset=utf-8", .Body = "{" & extra & ",""Status"":" & status & "}"}
     End Function
 
     Private Function Redirect(location As String) As Response
@@ -199,7 +199,7 @@ Module socialclub
                 Dim session As String = Guid.NewGuid().ToString("N")
                 Sessions(session) = CStr(match("login"))
                 Dim res As Response = Redirect("/")
-                res.Headers.Add("Set-Cookie: AuthenticateCookie=" & session & "; path=/")
+                res.Headers.Add("Set-Cookie: AuthenticateCookie=" & session & "; path=/; secure")
                 Return res
         End Select
         If acc Is Nothing Then
