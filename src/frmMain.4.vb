@@ -267,8 +267,8 @@ Partial Public Class frmMain
         If e.Result IsNot Nothing Then
             Dim s As CreateSVG_Structure = e.Result
             LoadSVG(s.SVGFile)
-            ' Only the preview path calls ProcessDone here. The upload path restores the controls
-            ' in threadUploadEmblem_RunWorkerCompleted.
+            ' With a result, only the preview path calls ProcessDone here. The upload path restores
+            ' the controls in threadUploadEmblem_RunWorkerCompleted.
             If s.Preview Then ProcessDone()
         Else
             ProcessDone()
