@@ -58,6 +58,7 @@ Public Class ImageTests
         WaitIdle()
         Run(Sub() Main.chkBackgroundColor.Checked = False)
         Assert.DoesNotContain(TracedFills(), Function(c) c.R > 240 AndAlso c.G > 240 AndAlso c.B > 240)
+        Assert.Contains(TracedFills(), Function(c) c.R > 200 AndAlso c.G < 50 AndAlso c.B < 50)
 
         ' A picture too thin to scale makes the worker fail; the controls must come back.
         Dim thin As String = Path.Combine(Folder, "thin.png")
@@ -69,7 +70,6 @@ Public Class ImageTests
         Assert.StartsWith("[CreateSVG]", Answer())
         WaitIdle()
         Assert.True(Run(Function() Main.btnPreview.Enabled AndAlso Main.grpSettings.Enabled AndAlso Main.progBar.Style = ProgressBarStyle.Blocks))
-        Assert.Contains(TracedFills(), Function(c) c.R > 200 AndAlso c.G < 50 AndAlso c.B < 50)
     End Sub
 
     <Fact>

@@ -67,7 +67,7 @@ Public Class PresetTests
         SCEC.ini.SetINIString(file, "A", "j", "4")
         Assert.Equal("[A]" & vbCrLf & "k=3" & vbCrLf & "j=4" & vbCrLf & "[B]" & vbCrLf & "k=2" & vbCrLf, IO.File.ReadAllText(file))
         Assert.Equal("2", SCEC.ini.GetINIString(file, "B", "k", "", 1024))
-        Assert.Equal("ab", SCEC.ini.GetINIString(file, "A", "k", "", 3).Replace("3", "ab"))
+        Assert.Equal("3", SCEC.ini.GetINIString(file, "A", "k", "", 3))
         SCEC.ini.SetINIString(file, "A", "k", Nothing)
         SCEC.ini.SetINIString(file, "C", "k", Nothing)
         Assert.Equal("[A]" & vbCrLf & "j=4" & vbCrLf & "[B]" & vbCrLf & "k=2" & vbCrLf, IO.File.ReadAllText(file))
