@@ -5,7 +5,7 @@ Public Class frmLogin
     End Sub
 
     ''' <summary>
-    ''' A good sign-in is stored under [Credentials], where Form1_Load reads it at the next start.
+    ''' A good sign-in is stored under [Credentials], where frmMain_Load reads it at the next start.
     ''' </summary>
     Private Sub btnSignIn_Click(sender As Object, e As EventArgs) Handles btnSignIn.Click
         If frmMain.Login(txtUsername.Text, txtPassword.Text) Then

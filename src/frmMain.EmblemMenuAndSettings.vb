@@ -384,22 +384,22 @@ Partial Public Class frmMain
     Private Sub ColorSpy_Tick(sender As System.Object, e As System.EventArgs) _
         Handles ColorSpy.Tick
         Dim DC As Integer
-        Dim Color_Renamed As Integer
-        Dim R_Renamed, G As String
+        Dim PixelColor As Integer
+        Dim R, G As String
         Dim B As String
         ' GetDC(0) is the device context of the whole screen, so the pixel under the cursor is
         ' read even when it lies outside this form.
         DC = GetDC(0)
         ' GetPixel returns a COLORREF laid out as 0x00BBGGRR, so red is the low byte and blue the
         ' third. For example, &H00336699 gives R=153, G=102 and B=51, which is shown as "996633".
-        Color_Renamed = GetPixel(DC, Cursor.Position.X, Cursor.Position.Y)
+        PixelColor = GetPixel(DC, Cursor.Position.X, Cursor.Position.Y)
         ReleaseDC(0, DC)
-        R_Renamed = CStr(Color_Renamed And &HFF)
-        G = CStr((Color_Renamed \ &H100) And &HFF)
-        B = CStr((Color_Renamed \ &H10000) And &HFF)
+        R = CStr(PixelColor And &HFF)
+        G = CStr((PixelColor \ &H100) And &HFF)
+        B = CStr((PixelColor \ &H10000) And &HFF)
 
-        picBackgroundColor.BackColor = Color.FromArgb(R_Renamed, G, B)
-        txtHTMLColor.Text = ToHTML(R_Renamed) & ToHTML(G) & ToHTML(B)
+        picBackgroundColor.BackColor = Color.FromArgb(R, G, B)
+        txtHTMLColor.Text = ToHTML(R) & ToHTML(G) & ToHTML(B)
     End Sub
     Private Sub btnPickColor_Click(sender As System.Object, e As System.EventArgs) _
         Handles btnPickColor.Click

@@ -79,19 +79,19 @@ Partial Public Class frmMain
             SendRequest.UserAgent = strUserAgent
             SendRequest.Accept = ("text/html,application/xhtml+xml,application/xml;q=0.9,*/*;q=0.8")
             SendRequest.Referer = ("http://socialclub.rockstargames.com/crews")
-            Dim Request = CType(SendRequest.GetResponse, HttpWebResponse)
-            Dim ResponstStream = Request.GetResponseStream()
-            If Request.ContentEncoding.ToLower().Contains("gzip") Then
-                ResponstStream = New GZipStream(ResponstStream, CompressionMode.Decompress)
-            ElseIf Request.ContentEncoding.ToLower().Contains("deflate") Then
-                ResponstStream = New DeflateStream(ResponstStream, CompressionMode.Decompress)
+            Dim Response = CType(SendRequest.GetResponse, HttpWebResponse)
+            Dim ResponseStream = Response.GetResponseStream()
+            If Response.ContentEncoding.ToLower().Contains("gzip") Then
+                ResponseStream = New GZipStream(ResponseStream, CompressionMode.Decompress)
+            ElseIf Response.ContentEncoding.ToLower().Contains("deflate") Then
+                ResponseStream = New DeflateStream(ResponseStream, CompressionMode.Decompress)
             End If
-            Dim sr = New StreamReader(ResponstStream)
+            Dim sr = New StreamReader(ResponseStream)
 
             Dim strData As String = sr.ReadToEnd
-            Request.Close()
+            Response.Close()
             sr.Close()
-            ResponstStream.Close()
+            ResponseStream.Close()
             Dim VerificationToken As String = getNameValue(strData, "__RequestVerificationToken")
             Dim isClosed As String = "open"
             If strData.Contains("input type=""checkbox"" value=""invite""") Then
@@ -127,18 +127,18 @@ Partial Public Class frmMain
                             dataStream.Write(postBytes, 0, postBytes.Length)
                             dataStream.Close()
                             SendRequest.Timeout = intTimeout
-                            Dim RequeDo = CType(SendRequest.GetResponse, HttpWebResponse)
-                            ResponstStream = RequeDo.GetResponseStream()
-                            If RequeDo.ContentEncoding.ToLower().Contains("gzip") Then
-                                ResponstStream = New GZipStream(ResponstStream, CompressionMode.Decompress)
-                            ElseIf RequeDo.ContentEncoding.ToLower().Contains("deflate") Then
-                                ResponstStream = New DeflateStream(ResponstStream, CompressionMode.Decompress)
+                            Dim EditResponse = CType(SendRequest.GetResponse, HttpWebResponse)
+                            ResponseStream = EditResponse.GetResponseStream()
+                            If EditResponse.ContentEncoding.ToLower().Contains("gzip") Then
+                                ResponseStream = New GZipStream(ResponseStream, CompressionMode.Decompress)
+                            ElseIf EditResponse.ContentEncoding.ToLower().Contains("deflate") Then
+                                ResponseStream = New DeflateStream(ResponseStream, CompressionMode.Decompress)
                             End If
-                            sr = New StreamReader(ResponstStream)
+                            sr = New StreamReader(ResponseStream)
                             strData = sr.ReadToEnd
-                            RequeDo.Close()
+                            EditResponse.Close()
                             sr.Close()
-                            ResponstStream.Close()
+                            ResponseStream.Close()
                             If strData.Contains("{""Status"":true}") Then
                                 Return True
                             End If
@@ -152,7 +152,7 @@ Partial Public Class frmMain
         End Try
         Return False
     End Function
-    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmMain_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         If m_loaded = True Then Return
         AddHandler AppDomain.CurrentDomain.AssemblyResolve, AddressOf RetrieveEmbeddedAssembly
 

@@ -18,7 +18,7 @@ Partial Public Class frmMain
                 Dim skip As Boolean = False
 
                 For Each mnu As ToolStripMenuItem In MenuPresets.Items.OfType(Of ToolStripMenuItem)
-                    If mnu.Name = PresetSuffix & PresetName Then
+                    If mnu.Name = PresetPrefix & PresetName Then
                         skip = True
                         Exit For
                     End If
@@ -27,7 +27,7 @@ Partial Public Class frmMain
                     Dim tsmi As New ToolStripMenuItem
                     ' The item name carries the prefix so the click handler can recover the preset
                     ' name from the sender alone.
-                    tsmi.Name = PresetSuffix & PresetName
+                    tsmi.Name = PresetPrefix & PresetName
                     tsmi.Text = PresetName
                     MenuPresets.Items.Add(tsmi)
                     AddHandler tsmi.MouseUp, AddressOf mnuCustomPreset_MouseUp
@@ -39,8 +39,8 @@ Partial Public Class frmMain
     Private Sub mnuCustomPreset_MouseUp(sender As Object, e As MouseEventArgs)
         ' The sender is read late-bound, so this only works for objects that expose a Name
         ' property.
-        If sender.Name.StartsWith(PresetSuffix) Then
-            Dim strPresetName As String = sender.Name.Substring(PresetSuffix.Length, sender.Name.Length - PresetSuffix.Length)
+        If sender.Name.StartsWith(PresetPrefix) Then
+            Dim strPresetName As String = sender.Name.Substring(PresetPrefix.Length, sender.Name.Length - PresetPrefix.Length)
             If e.Button = MouseButtons.Left Then
                 Try
                     ' A preset is 14 comma-separated fields in the fixed order below. Any other
@@ -76,7 +76,7 @@ Partial Public Class frmMain
                     ' Disposing removes the item from MenuPresets.Items, so the loop must exit at
                     ' once instead of continuing over the changed collection.
                     For Each mnu As ToolStripMenuItem In MenuPresets.Items.OfType(Of ToolStripMenuItem)
-                        If mnu.Name = PresetSuffix & strPresetName Then
+                        If mnu.Name = PresetPrefix & strPresetName Then
                             mnu.Dispose()
                             Exit For
                         End If

@@ -449,7 +449,7 @@ Partial Public Class frmMain
     End Sub
 
 
-    Private Sub RefreshEmblemsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles btnRefreshEmblems.Click
+    Private Sub btnRefreshEmblems_Click(sender As Object, e As EventArgs) Handles btnRefreshEmblems.Click
         RefreshEmblems()
     End Sub
     Private Sub ClearEmblems()

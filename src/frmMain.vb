@@ -96,7 +96,7 @@ Partial Public Class frmMain
 
 #Region "Preset Handling"
 
-    Private Const PresetSuffix As String = "preset_"
+    Private Const PresetPrefix As String = "preset_"
 
 #End Region
 
@@ -108,7 +108,7 @@ Partial Public Class frmMain
     End Function
 
     ''' <summary>
-    ''' Accepts the web service's certificate; Form1_Load installs this as the process-wide callback.
+    ''' Accepts the web service's certificate; frmMain_Load installs this as the process-wide callback.
     ''' </summary>
     Private Function ValidateCallback(sender As Object, certificate As System.Security.Cryptography.X509Certificates.X509Certificate, chain As System.Security.Cryptography.X509Certificates.X509Chain, sslPolicyErrors As Net.Security.SslPolicyErrors) As Boolean
         Return True

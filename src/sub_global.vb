@@ -68,7 +68,7 @@ Module sub_global
         If value < min Then Return min Else If value > max Then Return max Else Return value
     End Function
 
-    Public Sub SaveViewerCliboardFileCopy()
+    Public Sub SaveViewerClipboardFileCopy()
 
         Try
             ' Acts only when the clipboard holds at least one dropped file; otherwise nothing is
@@ -145,7 +145,7 @@ Module sub_global
         Find = -1
     End Function
 
-    Public Function Aquare(f As Single) As Single
+    Public Function Square(f As Single) As Single
         Return f * f
     End Function
 

@@ -41,7 +41,7 @@ Module sub_math
         Return Math.Atan2(p1.Y - p2.Y, p1.X - p2.X) * (180 / Math.PI)
     End Function
 
-    Public Function Aquare(ByVal f As Single) As Single
+    Public Function Square(ByVal f As Single) As Single
         Return f * f
     End Function
 #End Region
@@ -50,7 +50,7 @@ Module sub_math
 #End Region
 
 #Region "Variables"
-    Public Const Pi2 = Math.PI / 2
+    Public Const HalfPi = Math.PI / 2
 #End Region
 
 End Module

@@ -16,12 +16,12 @@ Module sub_misc
 
         Dim bnodes = levels
 
-        Dim bpmperbar = 4
+        Dim beatsperbar = 4
 
         ' Four beats per bar, so bpm 120 gives 120 / 60 / 4 = 0.5 bars per second. A bpm of 0
         ' makes the next division infinite, and the Integer conversion below then throws
         ' OverflowException.
-        Dim barspersecond = bpm / 60 / bpmperbar
+        Dim barspersecond = bpm / 60 / beatsperbar
 
         ' This stays a Double. At bpm 120 it is 16000 / 0.5 = 32000 samples per bar.
         Dim samplesperbar = sample_rate / barspersecond
