@@ -66,7 +66,6 @@ Partial Public Class frmMain
                     li.Selected = False
 
                     Dim rfi As RockstarRequestInfo = getRockstarRequestInfo()
-                    Dim hash As String = rfi.hash
                     Dim rvt As String = rfi.RequestVerificationToken
                     Dim original_emblemid As String = li.Name
                     Dim request As HttpWebRequest = WebRequest.Create("https://socialclub.rockstargames.com/emblems/activate")
@@ -138,7 +137,6 @@ Partial Public Class frmMain
                     li.Selected = False
 
                     Dim rfi As RockstarRequestInfo = getRockstarRequestInfo()
-                    Dim hash As String = rfi.hash
                     Dim rvt As String = rfi.RequestVerificationToken
                     Dim original_emblemid As String = li.Name
                     Dim request As HttpWebRequest = WebRequest.Create("https://socialclub.rockstargames.com/emblems/publish")
@@ -222,7 +220,6 @@ Partial Public Class frmMain
                     li.Selected = False
 
                     Dim rfi As RockstarRequestInfo = getRockstarRequestInfo()
-                    Dim hash As String = rfi.hash
                     Dim rvt As String = rfi.RequestVerificationToken
                     Dim original_emblemid As String = li.Name
                     Dim request As HttpWebRequest = WebRequest.Create("https://socialclub.rockstargames.com/emblems/delete")
@@ -277,83 +274,83 @@ Partial Public Class frmMain
 
     Private Sub cntColorCount_ValueChanged(sender As System.Object, e As System.EventArgs) _
         Handles cntColorCount.ValueChanged
-        _DoNotHandleValueChanged: If CType(sender, NumericUpDown).Name = "btnDefaultValues" Then Exit Sub
+        If CType(sender, NumericUpDown).Name = "btnDefaultValues" Then Exit Sub
         ' Any change to a tracing option rebuilds the preview only when auto-preview is on.
         If chkAutoPreview.Checked Then PreviewSVG()
     End Sub
 
     Private Sub cntCornerAlwaysThreshold_ValueChanged(sender As System.Object, e As System.EventArgs) _
         Handles cntCornerAlwaysThreshold.ValueChanged
-        _DoNotHandleValueChanged: If CType(sender, NumericUpDown).Name = "btnDefaultValues" Then Exit Sub
+        If CType(sender, NumericUpDown).Name = "btnDefaultValues" Then Exit Sub
         If chkAutoPreview.Checked Then PreviewSVG()
     End Sub
 
     Private Sub cntCornerSurround_ValueChanged(sender As System.Object, e As System.EventArgs) _
         Handles cntCornerSurround.ValueChanged
-        _DoNotHandleValueChanged: If CType(sender, NumericUpDown).Name = "btnDefaultValues" Then Exit Sub
+        If CType(sender, NumericUpDown).Name = "btnDefaultValues" Then Exit Sub
         If chkAutoPreview.Checked Then PreviewSVG()
     End Sub
     Private Sub cntCornerThreshold_ValueChanged(sender As System.Object, e As System.EventArgs) _
         Handles cntCornerThreshold.ValueChanged
-        _DoNotHandleValueChanged: If CType(sender, NumericUpDown).Name = "btnDefaultValues" Then Exit Sub
+        If CType(sender, NumericUpDown).Name = "btnDefaultValues" Then Exit Sub
         If chkAutoPreview.Checked Then PreviewSVG()
     End Sub
 
     Private Sub cntDespeckleLevel_ValueChanged(sender As System.Object, e As System.EventArgs) _
         Handles cntDespeckleLevel.ValueChanged
-        _DoNotHandleValueChanged: If CType(sender, NumericUpDown).Name = "btnDefaultValues" Then Exit Sub
+        If CType(sender, NumericUpDown).Name = "btnDefaultValues" Then Exit Sub
         If chkAutoPreview.Checked Then PreviewSVG()
     End Sub
     Private Sub cntDespeckleTightness_ValueChanged(sender As System.Object, e As System.EventArgs) _
         Handles cntDespeckleTightness.ValueChanged
-        _DoNotHandleValueChanged: If CType(sender, NumericUpDown).Name = "btnDefaultValues" Then Exit Sub
+        If CType(sender, NumericUpDown).Name = "btnDefaultValues" Then Exit Sub
         If chkAutoPreview.Checked Then PreviewSVG()
     End Sub
 
     Private Sub cntDPI_ValueChanged(sender As System.Object, e As System.EventArgs) _
         Handles cntDPI.ValueChanged
-        _DoNotHandleValueChanged: If CType(sender, NumericUpDown).Name = "btnDefaultValues" Then Exit Sub
+        If CType(sender, NumericUpDown).Name = "btnDefaultValues" Then Exit Sub
         If chkAutoPreview.Checked Then PreviewSVG()
     End Sub
 
     Private Sub cntErrorThreshold_ValueChanged(sender As System.Object, e As System.EventArgs) _
         Handles cntErrorThreshold.ValueChanged
-        _DoNotHandleValueChanged: If CType(sender, NumericUpDown).Name = "btnDefaultValues" Then Exit Sub
+        If CType(sender, NumericUpDown).Name = "btnDefaultValues" Then Exit Sub
         If chkAutoPreview.Checked Then PreviewSVG()
     End Sub
 
     Private Sub cntFilterIterations_ValueChanged(sender As System.Object, e As System.EventArgs) _
         Handles cntFilterIterations.ValueChanged
-        _DoNotHandleValueChanged: If CType(sender, NumericUpDown).Name = "btnDefaultValues" Then Exit Sub
+        If CType(sender, NumericUpDown).Name = "btnDefaultValues" Then Exit Sub
         If chkAutoPreview.Checked Then PreviewSVG()
     End Sub
 
     Private Sub cntLineReversionThreshold_ValueChanged(sender As System.Object, e As System.EventArgs) _
     Handles cntLineReversionThreshold.ValueChanged
-        _DoNotHandleValueChanged: If CType(sender, NumericUpDown).Name = "btnDefaultValues" Then Exit Sub
+        If CType(sender, NumericUpDown).Name = "btnDefaultValues" Then Exit Sub
         If chkAutoPreview.Checked Then PreviewSVG()
     End Sub
     Private Sub cntTangentSurround_ValueChanged(sender As System.Object, e As System.EventArgs) _
         Handles cntTangentSurround.ValueChanged
-        _DoNotHandleValueChanged: If CType(sender, NumericUpDown).Name = "btnDefaultValues" Then Exit Sub
+        If CType(sender, NumericUpDown).Name = "btnDefaultValues" Then Exit Sub
         If chkAutoPreview.Checked Then PreviewSVG()
     End Sub
 
     Private Sub cntWidthWeightFactor_ValueChanged(sender As System.Object, e As System.EventArgs) _
         Handles cntWidthWeightFactor.ValueChanged
-        _DoNotHandleValueChanged: If CType(sender, NumericUpDown).Name = "btnDefaultValues" Then Exit Sub
+        If CType(sender, NumericUpDown).Name = "btnDefaultValues" Then Exit Sub
         If chkAutoPreview.Checked Then PreviewSVG()
     End Sub
 
     Private Sub chkCenterLine_CheckedChanged(sender As System.Object, e As System.EventArgs) _
         Handles chkCenterLine.CheckedChanged
-        _DoNotHandleValueChanged: If CType(sender, CheckBox).Name = "btnDefaultValues" Then Exit Sub
+        If CType(sender, CheckBox).Name = "btnDefaultValues" Then Exit Sub
         If chkAutoPreview.Checked Then PreviewSVG()
     End Sub
 
     Private Sub chkPreserveWidth_CheckedChanged(sender As System.Object, e As System.EventArgs) _
         Handles chkPreserveWidth.CheckedChanged
-        _DoNotHandleValueChanged: If CType(sender, CheckBox).Name = "btnDefaultValues" Then Exit Sub
+        If CType(sender, CheckBox).Name = "btnDefaultValues" Then Exit Sub
         If chkAutoPreview.Checked Then PreviewSVG()
     End Sub
 

@@ -26,7 +26,7 @@ Partial Public Class frmMain
             request.Headers = headers
             ' Expect100Continue is a process-wide ServicePointManager setting, so this line
             ' changes every later request the app makes, not just this one.
-            ServicePointManager.[Expect100Continue] = False
+            ServicePointManager.Expect100Continue = False
             ' Redirects are not followed; only the first response is read.
             request.AllowAutoRedirect = False
             request.KeepAlive = True
@@ -95,7 +95,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub ExitToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ExitToolStripMenuItem.Click
-        Application.[Exit]()
+        Application.Exit()
     End Sub
 
     Private Sub AboutToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AboutToolStripMenuItem.Click
@@ -373,7 +373,7 @@ Partial Public Class frmMain
         ' GetResponse throws, the exception propagates and AccountCookie is left as it was.
         Dim request As HttpWebRequest = DirectCast(WebRequest.Create("https://socialclub.rockstargames.com/profile/signin"), HttpWebRequest)
         request.Headers = headers
-        ServicePointManager.[Expect100Continue] = False
+        ServicePointManager.Expect100Continue = False
         request.AllowAutoRedirect = False
         request.Method = "GET"
         request.UserAgent = strUserAgent
@@ -395,7 +395,7 @@ Partial Public Class frmMain
     Private Function getRockstarRequestInfo() As RockstarRequestInfo
         Dim request As HttpWebRequest = DirectCast(WebRequest.Create("https://socialclub.rockstargames.com/emblems/new"), HttpWebRequest)
         request.Headers = headers
-        ServicePointManager.[Expect100Continue] = False
+        ServicePointManager.Expect100Continue = False
         request.CookieContainer = AccountCookie
         ' A redirect, such as one sent for an expired session, is not followed. The values are
         ' then read from that first response's body.
@@ -427,7 +427,6 @@ Partial Public Class frmMain
         responseStream.Close()
 
         Dim hash As String = getNameValue(pageData, "hash")
-        Dim RequestVerificationToken As String = getNameValue(pageData, "__RequestVerificationToken")
         Dim thisObj As RockstarRequestInfo
         thisObj.RequestVerificationToken = getNameValue(pageData, "__RequestVerificationToken")
         thisObj.hash = hash

@@ -203,7 +203,7 @@ Partial Public Class frmMain
                 preserveWidth & _
                 " -tangent-surround " & cntTangentSurround.Value & _
                 " -width-weight-factor " & cntWidthWeightFactor.Value
-            myProcess.StartInfo.WorkingDirectory = Application.StartupPath & "\autotrace"
+            myProcess.StartInfo.WorkingDirectory = autotraceDIR
             myProcess.StartInfo.UseShellExecute = False
             myProcess.StartInfo.CreateNoWindow = True
             myProcess.EnableRaisingEvents = False
@@ -330,10 +330,10 @@ Partial Public Class frmMain
             ServicePointManager.Expect100Continue = False
             request.CookieContainer = AccountCookie
             request.KeepAlive = True
-            ' -1 is Timeout.Infinite, so a large upload is not cut off. A stalled server keeps the
-            ' worker waiting with no limit.
-            request.ReadWriteTimeout = -1
-            request.Timeout = -1
+            ' With no time limit a large upload is not cut off, and a stalled server keeps the
+            ' worker waiting.
+            request.ReadWriteTimeout = Timeout.Infinite
+            request.Timeout = Timeout.Infinite
             request.Method = "POST"
             request.UserAgent = strUserAgent
             request.Accept = "*/*"
@@ -371,7 +371,7 @@ Partial Public Class frmMain
 
             ' Write the bytes to the request
             requestStream.Write(byteMessage, 0, byteMessage.Length)
-            request.Timeout = -1
+            request.Timeout = Timeout.Infinite
             ' GetResponse throws WebException on an HTTP error status. The catch below shows its
             ' message.
             Dim response As HttpWebResponse = request.GetResponse()

@@ -77,15 +77,12 @@ Module sub_global
                 Dim fnfound As StringCollection = My.Computer.Clipboard.GetFileDropList
                 If fnfound.Count >= 1 Then
 
-                    Dim gridSelection As New SavedGridSelection
-                    gridSelection = saveviewer.CreateSaveItemsFromSelected()
+                    Dim gridSelection As SavedGridSelection = saveviewer.CreateSaveItemsFromSelected()
 
                     Dim serializer As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
                     ' FileMode.Create overwrites any cutFiles.temp left from an earlier call.
                     Using file_stream As New FileStream(Global_Parameters.sys_TempPath + "cutFiles.temp", FileMode.Create, FileAccess.Write, FileShare.None)
-                        Dim serializeData As New SavedGridSelection
-                        serializeData = gridSelection
-                        serializer.Serialize(file_stream, serializeData)
+                        serializer.Serialize(file_stream, gridSelection)
                     End Using
 
 

@@ -14,8 +14,6 @@ Module sub_misc
         ' value.
         Dim si_smoother = 2
 
-        Dim bnodes = levels
-
         Dim beatsperbar = 4
 
         ' Four beats per bar, so bpm 120 gives 120 / 60 / 4 = 0.5 bars per second. A bpm of 0
@@ -29,7 +27,7 @@ Module sub_misc
         ' The loop below writes whole samples until a level's count reaches samplesperbar *
         ' si_smoother, so each level takes that product rounded up. With 5 levels at bpm 120 this
         ' is 5 * 64000 = 320000. An empty list gives no samples.
-        Dim numSamples As Integer = bnodes.Count * Math.Ceiling(samplesperbar * si_smoother)
+        Dim numSamples As Integer = levels.Count * Math.Ceiling(samplesperbar * si_smoother)
         ' Set the object lenghts
 
         Dim DATA_Length As Integer = numSamples
@@ -103,11 +101,11 @@ Module sub_misc
         Dim sscounter = 0
         Dim ssnumber = 0
 
-        While ssnumber < bnodes.Count
+        While ssnumber < levels.Count
 
             ' Levels must round to -128..127, because the value plus 128 is stored as a Byte below
             ' and throws OverflowException outside that range.
-            in_sample = bnodes(ssnumber)
+            in_sample = levels(ssnumber)
             sscounter = sscounter + 1
 
             ' sscounter is raised before the test, so each level is written for exactly
